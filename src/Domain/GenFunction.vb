@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Web.UI
-
 Namespace Cylaza.Sysatro.CAS.Domain
 
     ' Shared page helpers: the sign-in check, client script registration and the site's error log.

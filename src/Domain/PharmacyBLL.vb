@@ -1,4 +1,3 @@
-Imports System.Configuration
 Imports MySqlConnector
 
 Namespace Cylaza.Sysatro.CAS.Domain
