@@ -118,4 +118,22 @@ Public Class PriorAuthorizationStatusTests
         Assert.Matches("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d Method : GetAllergyDetails , Exception: .*PATIENT_ALLERGY.* doesn't exist .*MySqlException", added(0))
     End Sub
 
+    <Fact>
+    Public Sub Browser_ShowsTwoDecimalAmountsAndPagesTheGridTenRowsAPage()
+        Dim url = "http://127.0.0.1:8080/Login.aspx?HoCode=H1&PHCode=P1&PHCounter=C1&ReturnUrl=" & Uri.EscapeDataString("/Pharmacy/PriorAuthorizationStatus.aspx?drslno=1")
+        Dim start As New ProcessStartInfo("chromium", {"--headless", "--no-sandbox", "--disable-gpu", "--no-first-run", "--disable-background-networking",
+            "--disable-component-update", "--disable-sync", "--user-data-dir=" & Directory.CreateTempSubdirectory().FullName, "--dump-dom", url}) With {.RedirectStandardOutput = True}
+        Dim dom As String
+        Using chromium = Process.Start(start)
+            dom = chromium.StandardOutput.ReadToEnd()
+            chromium.WaitForExit()
+        End Using
+        Assert.Contains("<label id=""rptErxtblquantity"" class=""deciml"">2.50</label>", dom)
+        Assert.Contains("<label id=""rptErxtblcopay"" class=""deciml"">1.28</label>", dom)
+        Assert.Equal(10, Regex.Matches(dom, "id=""rptErxtbldrugcode""").Count)
+        Assert.Matches("data-dt-idx=""1""[^>]*>2</a>", dom)
+        Assert.DoesNotContain("data-dt-idx=""2""", dom)
+        Assert.DoesNotContain("dataTables_filter", dom)
+    End Sub
+
 End Class

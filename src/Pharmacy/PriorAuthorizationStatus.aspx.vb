@@ -21,6 +21,7 @@ Partial Public Class Pharmacy_PriorAuthorizationStatus
         _genFun.CheckSession()
         ' Registered on every request, postbacks included.
         _genFun.RunScript(Me, "setPageNation();", True)
+        _genFun.RunScript(Me, "converttodaecimal();", True)
         Try
             ' A missing PHCounter session value makes ToString throw, and the Catch below then
             ' sends the user to the login page as well.
@@ -61,7 +62,6 @@ Partial Public Class Pharmacy_PriorAuthorizationStatus
             End If
 
             bindRpt(Request("drslno"))
-            _genFun.RunScript(Me, "converttodaecimal();", True)
             ' Runs after patidLBL is filled, because the allergy lookup reads the patient number
             ' from it.
             GetAllergyDetails()
