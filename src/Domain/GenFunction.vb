@@ -20,8 +20,7 @@ Namespace Cylaza.Sysatro.CAS.Domain
         Public Sub AddToLogFile(ByVal Message As String, ByVal ex As Exception, ByVal Details As String, ByVal MoreDetails As String)
             Dim logDir = HttpContext.Current.Server.MapPath("~/App_Data")
             Directory.CreateDirectory(logDir)
-            Dim line = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & Message
-            line &= " | " & ex.ToString().Replace(Environment.NewLine, " ")
+            Dim line = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & Message & " | " & ex.ToString().Replace(Environment.NewLine, " ")
             If Details <> "" Then line &= " | " & Details
             If MoreDetails <> "" Then line &= " | " & MoreDetails
             File.AppendAllText(Path.Combine(logDir, "ErrorLog.txt"), line & Environment.NewLine)
